@@ -16,11 +16,10 @@ Public Class PageClient
         Html = http.GetStringAsync(url).Result
     End Sub
 
-    ''' <summary>Posts the form, changed by fields (Nothing unchecks or clears), with control clicked.</summary>
+    ''' <summary>Posts the form, changed by fields (name, value, ...; Nothing unchecks), with control clicked.</summary>
     Public Sub Click(ByVal control As String, ParamArray fields() As String)
         Dim form As New Dictionary(Of String, String)
-        For Each tag As Match In Regex.Matches(Html, "<input [^>]*>")
-            Dim attr = Regex.Matches(tag.Value, "(\w+)=""([^""]*)""").ToDictionary(Function(m) m.Groups(1).Value, Function(m) WebUtility.HtmlDecode(m.Groups(2).Value))
+        For Each attr In Inputs()
             Dim kind = attr("type")
             If kind = "hidden" OrElse kind = "text" OrElse ((kind = "checkbox" OrElse kind = "radio") AndAlso attr.ContainsKey("checked")) Then
                 form(attr("name")) = If(attr.ContainsKey("value"), attr("value"), "")
@@ -41,6 +40,21 @@ Public Class PageClient
         Assert.True(response.IsSuccessStatusCode, Html)
     End Sub
 
+    ''' <summary>The attributes of each input element of the page.</summary>
+    Private Function Inputs() As IEnumerable(Of Dictionary(Of String, String))
+        Return Regex.Matches(Html, "<input [^>]*>").Select(Function(tag) Regex.Matches(tag.Value, "(\w+)=""([^""]*)""").ToDictionary(Function(m) m.Groups(1).Value, Function(m) WebUtility.HtmlDecode(m.Groups(2).Value)))
+    End Function
+
+    Public Function Value(ByVal name As String) As String
+        Dim box = Inputs().Single(Function(attr) attr("name") = name)
+        Return If(box.ContainsKey("value"), box("value"), "")
+    End Function
+
+    ''' <summary>The values checked in a check box or radio button list.</summary>
+    Public Function Checked(ByVal list As String) As String()
+        Return Inputs().Where(Function(attr) attr.ContainsKey("checked") AndAlso attr("name").StartsWith(list)).Select(Function(attr) attr("value")).ToArray()
+    End Function
+
     ''' <summary>The name of a button in the grid row that shows the expense named.</summary>
     Public Function RowButton(ByVal expenseName As String, ByVal button As String) As String
         Return "GvExpense$" & Regex.Match(Html, "GvExpense_(ctl\d+)_LblExpenseName_\d+"">" & expenseName & "<").Groups(1).Value & "$" & button
@@ -53,19 +67,11 @@ Public Class PageClient
     ''' <summary>The group names shown in the nested grid of the row that shows the expense named.</summary>
     Public Function Groups(ByVal expenseName As String) As String()
         Dim row = Regex.Match(Html, "LblExpenseName_\d+"">" & expenseName & "<.*?(LblExpenseName_|id=""LblError"")", RegexOptions.Singleline).Value
-        Return Regex.Matches(row, "<td>([^<]+)</td>").Select(Function(m) m.Groups(1).Value).ToArray()
+        Return Regex.Matches(row, "<td>\s*([^<\s][^<]*?)\s*</td>").Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 
     ''' <summary>Whether the response runs the script that opens the popup panel.</summary>
     Public Function Shown(ByVal panel As String) As Boolean
         Return Regex.IsMatch(Html, "(?<!\{)document\.getElementById\('" & panel & "'\)\.style\.display='block'")
-    End Function
-
-    Public Function Value(ByVal name As String) As String
-        Return WebUtility.HtmlDecode(Regex.Match(Html, "name=""" & Regex.Escape(name) & """[^>]*?value=""([^""]*)""").Groups(1).Value)
-    End Function
-
-    Public Function Checked(ByVal list As String) As String()
-        Return Regex.Matches(Html, "name=""" & Regex.Escape(list) & "[^""]*"" value=""(\d+)"" checked=""checked""").Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 End Class
