@@ -31,12 +31,12 @@ Public Class ExpenseDocumentTests
         Assert.Equal({"ค่าอาหาร", "ค่าเดินทาง"}, page.Names())
         Assert.Equal(3, page.Html.Split("type=""checkbox"" name=""CkblDocInsert$").Length - 1)
         Assert.Equal(3, page.Html.Split("type=""checkbox"" name=""CkbDocEdit$").Length - 1)
-        Assert.False(page.Shown("Pnl1"))
+        Assert.Equal("", page.Popup("Pnl1"))
 
         Seed("")
         page = New PageClient
         Assert.Empty(page.Names())
-        Assert.True(page.Shown("Pnl1"))
+        Assert.Equal("block", page.Popup("Pnl1"))
     End Sub
 
     <Fact>
@@ -46,7 +46,7 @@ Public Class ExpenseDocumentTests
         page.Click("ImgInsert", "TxtExpenseName", "เก่า", "CkblDocInsert$0", "1")
         Assert.Equal("", page.Value("TxtExpenseName"))
         Assert.Empty(page.Checked("CkblDocInsert"))
-        Assert.True(page.Shown("Pnl1"))
+        Assert.Equal("block", page.Popup("Pnl1"))
 
         page.Click("BtnInsert", "TxtExpenseName", "ค่าที่พัก", "TxtExpenseDesp", "โรงแรม", "RbtnConstingInsert", "0", "TxtOrdering", "7", "CkblDocInsert$0", "1", "CkblDocInsert$2", "3")
         page.Click("ImgInsert")
@@ -54,7 +54,7 @@ Public Class ExpenseDocumentTests
         Assert.Equal("1|ค่าที่พัก|โรงแรม|0|7;2|ค่าน้ำมัน||1|3", Sql("SELECT * FROM expense ORDER BY ExpenseID"))
         Assert.Equal("1|1;1|3;2|2", Sql("SELECT * FROM expenselink ORDER BY ExpenseID, DocumentTypeGroupID"))
         Assert.Equal({"ค่าน้ำมัน", "ค่าที่พัก"}, page.Names())
-        Assert.False(page.Shown("Pnl1"))
+        Assert.Equal("none", page.Popup("Pnl1"))
     End Sub
 
     <Theory>
@@ -97,14 +97,14 @@ Public Class ExpenseDocumentTests
         Assert.Equal({"ค่าเดินทาง", "ต่างจังหวัด", "2"}, {page.Value("TxtExpenseNameEdit"), page.Value("TxtExpenseDespEdit"), page.Value("TxtOrderingEdit")})
         Assert.Equal({"1"}, page.Checked("RbtnCostingEdit"))
         Assert.Equal({"1", "2"}, page.Checked("CkbDocEdit"))
-        Assert.True(page.Shown("Pnl2"))
+        Assert.Equal("block", page.Popup("Pnl2"))
 
         page.Click("BtnUpdate", "TxtExpenseNameEdit", "ค่าเดินทางไกล", "RbtnCostingEdit", "0", "TxtOrderingEdit", "0", "CkbDocEdit$0", Nothing, "CkbDocEdit$1", Nothing, "CkbDocEdit$2", "3")
         Assert.Equal("1|ค่าเดินทางไกล|ต่างจังหวัด|0|0;2|ค่าอาหาร||0|1", Sql("SELECT * FROM expense ORDER BY ExpenseID"))
         Assert.Equal("1|3;2|3", Sql("SELECT * FROM expenselink ORDER BY ExpenseID"))
         Assert.Equal({"ค่าเดินทางไกล", "ค่าอาหาร"}, page.Names())
         Assert.Equal({"ใบสำคัญจ่าย"}, page.Groups("ค่าเดินทางไกล"))
-        Assert.False(page.Shown("Pnl2"))
+        Assert.Equal("none", page.Popup("Pnl2"))
     End Sub
 
     <Fact>
@@ -128,10 +128,10 @@ Public Class ExpenseDocumentTests
         Dim page As New PageClient
         page.Click("ImgInsert")
         page.Click("ImgBtnCancel", "TxtExpenseName", "ใหม่", "TxtOrdering", "9")
-        Assert.False(page.Shown("Pnl1"))
+        Assert.Equal("", page.Popup("Pnl1"))
         page.Click(page.RowButton("ค่าอาหาร", "ImgUpdate"))
         page.Click("ImgBtnCancel2", "TxtExpenseNameEdit", "ใหม่")
-        Assert.False(page.Shown("Pnl2"))
+        Assert.Equal("", page.Popup("Pnl2"))
         Assert.Equal(before, Sql("SELECT * FROM expense; SELECT * FROM expenselink"))
     End Sub
 

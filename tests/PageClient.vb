@@ -70,8 +70,8 @@ Public Class PageClient
         Return Regex.Matches(row, "<td>\s*([^<\s][^<]*?)\s*</td>").Select(Function(m) m.Groups(1).Value).ToArray()
     End Function
 
-    ''' <summary>Whether the response runs the script that opens the popup panel.</summary>
-    Public Function Shown(ByVal panel As String) As Boolean
-        Return Regex.IsMatch(Html, "(?<!\{)document\.getElementById\('" & panel & "'\)\.style\.display='block'")
+    ''' <summary>What the response's script does to the popup panel: "block" opens it, "none" closes it, "" leaves it.</summary>
+    Public Function Popup(ByVal panel As String) As String
+        Return Regex.Match(Html, "(?<!\{)document\.getElementById\('" & panel & "'\)\.style\.display='(\w+)'").Groups(1).Value
     End Function
 End Class
