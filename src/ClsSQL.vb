@@ -8,7 +8,7 @@ Namespace ClsSQLForWeb
     ''' </summary>
     Public Class ClsSQL
 
-        Private Function Command(ByVal cnn As OdbcConnection, ByVal sql As String, ByVal values() As Object) As OdbcCommand
+        Private Function Command(ByVal cnn As OdbcConnection, ByVal sql As String, ByVal ParamArray values() As Object) As OdbcCommand
             Dim cmd As New OdbcCommand(sql, cnn)
             For Each value As Object In values
                 cmd.Parameters.AddWithValue("?", value)
@@ -52,7 +52,7 @@ Namespace ClsSQLForWeb
 
         ''' <summary>The next free ID of the table: its highest field value + 1, or 1 when it is empty.</summary>
         Public Function SelectMaxID(ByVal cnn As OdbcConnection, ByVal table As String, ByVal field As String) As Integer
-            Return CInt(Command(cnn, "SELECT IFNULL(MAX(" & field & "), 0) + 1 FROM " & table, New Object() {}).ExecuteScalar())
+            Return CInt(Command(cnn, "SELECT IFNULL(MAX(" & field & "), 0) + 1 FROM " & table).ExecuteScalar())
         End Function
 
         Public Function InsertExpense(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByVal ExpenseName As String, ByVal ExpenseDesp As String, ByVal Costing As Integer, ByVal Ordering As Integer, ByRef msg As String) As Boolean

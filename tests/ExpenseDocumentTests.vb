@@ -24,6 +24,8 @@ Public Class ExpenseDocumentTests
 
     Private Const TwoExpenses As String = "INSERT INTO expense VALUES (1, 'ค่าเดินทาง', 'ต่างจังหวัด', 1, 2), (2, 'ค่าอาหาร', '', 0, 1); INSERT INTO expenselink VALUES (1, 1), (1, 2);"
 
+    Private Const AllRows As String = "SELECT * FROM expense; SELECT * FROM expenselink"
+
     <Fact>
     Public Sub OpenListsExpensesByOrderingAndOpensInsertDialogWhenThereIsNone()
         Seed(TwoExpenses)
@@ -64,12 +66,12 @@ Public Class ExpenseDocumentTests
     <InlineData("ImgUpdate", "BtnUpdate", "TxtOrderingEdit", "กรุณากรอกหมายเลขจัดเรียง")>
     Public Sub SavingWithoutNameOrOrderingAlertsAndSavesNothing(ByVal open As String, ByVal save As String, ByVal emptyBox As String, ByVal alert As String)
         Seed(TwoExpenses)
-        Dim before = Sql("SELECT * FROM expense; SELECT * FROM expenselink")
+        Dim before = Sql(AllRows)
         Dim page As New PageClient
         page.Click(If(open = "ImgUpdate", page.RowButton("ค่าอาหาร", open), open))
         page.Click(save, "TxtExpenseName", "ใหม่", "TxtOrdering", "9", emptyBox, "", "CkblDocInsert$0", "1", "CkbDocEdit$2", "3")
         Assert.Contains("alert('" & alert & " ')", page.Html)
-        Assert.Equal(before, Sql("SELECT * FROM expense; SELECT * FROM expenselink"))
+        Assert.Equal(before, Sql(AllRows))
     End Sub
 
     <Fact>
@@ -124,7 +126,7 @@ Public Class ExpenseDocumentTests
     <Fact>
     Public Sub CancelClosesEitherDialogWithoutSaving()
         Seed(TwoExpenses)
-        Dim before = Sql("SELECT * FROM expense; SELECT * FROM expenselink")
+        Dim before = Sql(AllRows)
         Dim page As New PageClient
         page.Click("ImgInsert")
         page.Click("ImgBtnCancel", "TxtExpenseName", "ใหม่", "TxtOrdering", "9")
@@ -132,7 +134,7 @@ Public Class ExpenseDocumentTests
         page.Click(page.RowButton("ค่าอาหาร", "ImgUpdate"))
         page.Click("ImgBtnCancel2", "TxtExpenseNameEdit", "ใหม่")
         Assert.Equal("", page.Popup("Pnl2"))
-        Assert.Equal(before, Sql("SELECT * FROM expense; SELECT * FROM expenselink"))
+        Assert.Equal(before, Sql(AllRows))
     End Sub
 
 End Class

@@ -11,8 +11,9 @@ Namespace AjaxControlToolkit
 
         Public Property TargetControlID As String
 
-        Protected Function ClientIDOf(ByVal id As String) As String
-            Return NamingContainer.FindControl(id).ClientID
+        ''' <summary>The script expression for the browser element of the control with this ID.</summary>
+        Protected Function Element(ByVal id As String) As String
+            Return "document.getElementById('" & NamingContainer.FindControl(id).ClientID & "')"
         End Function
 
         Protected Sub Register(ByVal key As String, ByVal script As String)
@@ -31,7 +32,7 @@ Namespace AjaxControlToolkit
         Public Property CancelControlID As String
 
         Private Function Display(ByVal value As String) As String
-            Return "document.getElementById('" & ClientIDOf(PopupControlID) & "').style.display='" & value & "';"
+            Return Element(PopupControlID) & ".style.display='" & value & "';"
         End Function
 
         Public Sub Show()
@@ -44,9 +45,9 @@ Namespace AjaxControlToolkit
 
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
             MyBase.OnPreRender(e)
-            Dim script As String = "document.getElementById('" & ClientIDOf(TargetControlID) & "').onclick=function(){" & Display("block") & "return false;};"
+            Dim script As String = Element(TargetControlID) & ".onclick=function(){" & Display("block") & "return false;};"
             If Not String.IsNullOrEmpty(CancelControlID) Then
-                script &= "document.getElementById('" & ClientIDOf(CancelControlID) & "').onclick=function(){" & Display("none") & "return false;};"
+                script &= Element(CancelControlID) & ".onclick=function(){" & Display("none") & "return false;};"
             End If
             Register("wire", script)
         End Sub
@@ -64,7 +65,7 @@ Namespace AjaxControlToolkit
 
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
             MyBase.OnPreRender(e)
-            Register("filter", "document.getElementById('" & ClientIDOf(TargetControlID) & "').oninput=function(){this.value=this.value.replace(/[^0-9]/g,'');};")
+            Register("filter", Element(TargetControlID) & ".oninput=function(){this.value=this.value.replace(/[^0-9]/g,'');};")
         End Sub
     End Class
 
