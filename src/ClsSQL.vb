@@ -63,16 +63,16 @@ Namespace ClsSQLForWeb
             Return Execute(cnn, "UPDATE expense SET ExpenseName = ?, ExpenseDesp = ?, Costing = ?, Ordering = ? WHERE ExpenseID = ?", msg, ExpenseName, ExpenseDesp, Costing, Ordering, ExpenseID)
         End Function
 
-        Public Function InsertExpenselink(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByVal DocumentTypeGroupID As Integer) As Boolean
-            Return Execute(cnn, "INSERT INTO expenselink (ExpenseID, DocumentTypeGroupID) VALUES (?, ?)", "", ExpenseID, DocumentTypeGroupID)
+        Public Function InsertExpenselink(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByVal DocumentTypeGroupID As Integer, ByRef msg As String) As Boolean
+            Return Execute(cnn, "INSERT INTO expenselink (ExpenseID, DocumentTypeGroupID) VALUES (?, ?)", msg, ExpenseID, DocumentTypeGroupID)
         End Function
 
-        Public Function DeleteExpense(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer) As Boolean
-            Return Execute(cnn, "DELETE FROM expense WHERE ExpenseID = ?", "", ExpenseID)
+        Public Function DeleteExpense(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByRef msg As String) As Boolean
+            Return Execute(cnn, "DELETE FROM expense WHERE ExpenseID = ?", msg, ExpenseID)
         End Function
 
-        Public Function DeleteEpenselinkAll(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer) As Boolean
-            Return Execute(cnn, "DELETE FROM expenselink WHERE ExpenseID = ?", "", ExpenseID)
+        Public Function DeleteEpenselinkAll(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByRef msg As String) As Boolean
+            Return Execute(cnn, "DELETE FROM expenselink WHERE ExpenseID = ?", msg, ExpenseID)
         End Function
 
     End Class

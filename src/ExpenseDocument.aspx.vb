@@ -139,7 +139,7 @@ Partial Class Expense_ExpenseDocument
         If TxtExpenseName.Text = "" Then
             ScriptManager.RegisterStartupScript(Page, GetType(String), "Test", "<script>alert('กรุณากรอกชื่อรายงาน ')</script>", False)
             Exit Sub
-        ElseIf TxtOrdering.Text = "" Then
+        ElseIf Not Integer.TryParse(TxtOrdering.Text, Nothing) Then
             ScriptManager.RegisterStartupScript(Page, GetType(String), "Test", "<script>alert('กรุณากรอกหมายเลขจัดเรียง ')</script>", False)
             Exit Sub
         Else
@@ -160,7 +160,7 @@ Partial Class Expense_ExpenseDocument
             ' and any earlier links in place.
             For Me.i = 0 To CkblDocInsert.Items.Count - 1
                 If CkblDocInsert.Items.Item(i).Selected Then
-                    If getInfo.InsertExpenselink(objCnn, ExpenseID, CkblDocInsert.Items.Item(i).Value) = False Then
+                    If getInfo.InsertExpenselink(objCnn, ExpenseID, CkblDocInsert.Items.Item(i).Value, msg) = False Then
                         LblError.Text = msg
                         Exit Sub
                     End If
@@ -185,12 +185,13 @@ Partial Class Expense_ExpenseDocument
 
     Protected Sub ImgDelete_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
         Dim ID As Integer = GvExpense.DataKeys.Item(sender.tabindex).Value.ToString
+        Dim msg As String = ""
         Try
 
             ' Links are deleted only after the expense row is deleted, and the grid is refreshed
-            ' only when both deletes succeed.
-            If getInfo.DeleteExpense(objCnn, ID) Then
-                If getInfo.DeleteEpenselinkAll(objCnn, ID) Then
+            ' only when both deletes succeed; a failed delete shows its error.
+            If getInfo.DeleteExpense(objCnn, ID, msg) Then
+                If getInfo.DeleteEpenselinkAll(objCnn, ID, msg) Then
                     Dim DT As DataTable = getInfo.expense(objCnn)
                     If DT.Rows.Count > 0 Then
                         GvExpense.DataSource = DT
@@ -200,7 +201,11 @@ Partial Class Expense_ExpenseDocument
                         GvExpense.DataSource = Nothing
                         GvExpense.DataBind()
                     End If
+                Else
+                    LblError.Text = msg
                 End If
+            Else
+                LblError.Text = msg
             End If
 
         Catch ex As Exception
@@ -254,7 +259,7 @@ Partial Class Expense_ExpenseDocument
         If TxtExpenseNameEdit.Text = "" Then
             ScriptManager.RegisterStartupScript(Page, GetType(String), "Test", "<script>alert('กรุณากรอกชื่อรายงาน ')</script>", False)
             Exit Sub
-        ElseIf TxtOrderingEdit.Text = "" Then
+        ElseIf Not Integer.TryParse(TxtOrderingEdit.Text, Nothing) Then
             ScriptManager.RegisterStartupScript(Page, GetType(String), "Test", "<script>alert('กรุณากรอกหมายเลขจัดเรียง ')</script>", False)
             Exit Sub
         Else
@@ -268,10 +273,16 @@ Partial Class Expense_ExpenseDocument
                 End If
                 ' Links are replaced as a whole: all are deleted, then one row is added per
                 ' checked group.
-                Call getInfo.DeleteEpenselinkAll(objCnn, ExpenseID)
+                If getInfo.DeleteEpenselinkAll(objCnn, ExpenseID, msg) = False Then
+                    LblError.Text = msg
+                    Exit Sub
+                End If
                 For Me.i = 0 To CkbDocEdit.Items.Count - 1
                     If CkbDocEdit.Items(i).Selected Then
-                        getInfo.InsertExpenselink(objCnn, ExpenseID, CkbDocEdit.Items(i).Value)
+                        If getInfo.InsertExpenselink(objCnn, ExpenseID, CkbDocEdit.Items(i).Value, msg) = False Then
+                            LblError.Text = msg
+                            Exit Sub
+                        End If
                     End If
                 Next
                 Call GridViewExpense()

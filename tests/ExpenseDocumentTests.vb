@@ -60,16 +60,18 @@ Public Class ExpenseDocumentTests
     End Sub
 
     <Theory>
-    <InlineData("ImgInsert", "BtnInsert", "TxtExpenseName", "กรุณากรอกชื่อรายงาน")>
-    <InlineData("ImgInsert", "BtnInsert", "TxtOrdering", "กรุณากรอกหมายเลขจัดเรียง")>
-    <InlineData("ImgUpdate", "BtnUpdate", "TxtExpenseNameEdit", "กรุณากรอกชื่อรายงาน")>
-    <InlineData("ImgUpdate", "BtnUpdate", "TxtOrderingEdit", "กรุณากรอกหมายเลขจัดเรียง")>
-    Public Sub SavingWithoutNameOrOrderingAlertsAndSavesNothing(ByVal open As String, ByVal save As String, ByVal emptyBox As String, ByVal alert As String)
+    <InlineData("ImgInsert", "BtnInsert", "TxtExpenseName", "", "กรุณากรอกชื่อรายงาน")>
+    <InlineData("ImgInsert", "BtnInsert", "TxtOrdering", "", "กรุณากรอกหมายเลขจัดเรียง")>
+    <InlineData("ImgInsert", "BtnInsert", "TxtOrdering", "99999999999", "กรุณากรอกหมายเลขจัดเรียง")>
+    <InlineData("ImgUpdate", "BtnUpdate", "TxtExpenseNameEdit", "", "กรุณากรอกชื่อรายงาน")>
+    <InlineData("ImgUpdate", "BtnUpdate", "TxtOrderingEdit", "", "กรุณากรอกหมายเลขจัดเรียง")>
+    <InlineData("ImgUpdate", "BtnUpdate", "TxtOrderingEdit", "99999999999", "กรุณากรอกหมายเลขจัดเรียง")>
+    Public Sub SavingWithoutNameOrWithOrderingThatIsNoIntegerAlertsAndSavesNothing(ByVal open As String, ByVal save As String, ByVal box As String, ByVal text As String, ByVal alert As String)
         Seed(TwoExpenses)
         Dim before = Sql(AllRows)
         Dim page As New PageClient
         page.Click(If(open = "ImgUpdate", page.RowButton("ค่าอาหาร", open), open))
-        page.Click(save, "TxtExpenseName", "ใหม่", "TxtOrdering", "9", emptyBox, "", "CkblDocInsert$0", "1", "CkbDocEdit$2", "3")
+        page.Click(save, "TxtExpenseName", "ใหม่", "TxtOrdering", "9", box, text, "CkblDocInsert$0", "1", "CkbDocEdit$2", "3")
         Assert.Contains("alert('" & alert & " ')", page.Html)
         Assert.Equal(before, Sql(AllRows))
     End Sub
