@@ -59,7 +59,7 @@ Namespace ClsSQLForWeb
             Return Execute(cnn, "INSERT INTO expense (ExpenseID, ExpenseName, ExpenseDesp, Costing, Ordering) VALUES (?, ?, ?, ?, ?)", msg, ExpenseID, ExpenseName, ExpenseDesp, Costing, Ordering)
         End Function
 
-        Public Function UpdataExpense(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByVal ExpenseName As String, ByVal ExpenseDesp As String, ByVal Costing As Integer, ByVal Ordering As Integer, ByRef msg As String) As Boolean
+        Public Function UpdateExpense(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByVal ExpenseName As String, ByVal ExpenseDesp As String, ByVal Costing As Integer, ByVal Ordering As Integer, ByRef msg As String) As Boolean
             Return Execute(cnn, "UPDATE expense SET ExpenseName = ?, ExpenseDesp = ?, Costing = ?, Ordering = ? WHERE ExpenseID = ?", msg, ExpenseName, ExpenseDesp, Costing, Ordering, ExpenseID)
         End Function
 
@@ -71,7 +71,7 @@ Namespace ClsSQLForWeb
             Return Execute(cnn, "DELETE FROM expense WHERE ExpenseID = ?", msg, ExpenseID)
         End Function
 
-        Public Function DeleteEpenselinkAll(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByRef msg As String) As Boolean
+        Public Function DeleteExpenselinkAll(ByVal cnn As OdbcConnection, ByVal ExpenseID As Integer, ByRef msg As String) As Boolean
             Return Execute(cnn, "DELETE FROM expenselink WHERE ExpenseID = ?", msg, ExpenseID)
         End Function
 

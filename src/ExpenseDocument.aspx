@@ -68,7 +68,7 @@
                     <td><asp:UpdatePanel ID="UpdatePanel12" runat="server"><ContentTemplate><asp:TextBox ID="TxtExpenseDesp" runat="server" /></ContentTemplate></asp:UpdatePanel></td></tr>
                 <tr><td><asp:Label ID="lblCosting0" runat="server" Text="คิดต้นทุน" /></td>
                     <td><asp:UpdatePanel ID="UpdatePanel13" runat="server"><ContentTemplate>
-                        <asp:RadioButtonList ID="RbtnConstingInsert" runat="server" RepeatDirection="Horizontal">
+                        <asp:RadioButtonList ID="RbtnCostingInsert" runat="server" RepeatDirection="Horizontal">
                             <asp:ListItem Value="1" Text="คิด" Selected="True" />
                             <asp:ListItem Value="0" Text="ไม่คิด" />
                         </asp:RadioButtonList>

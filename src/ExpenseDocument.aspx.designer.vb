@@ -175,13 +175,13 @@ Partial Public Class Expense_ExpenseDocument
     Protected WithEvents lblCosting0 As Global.System.Web.UI.WebControls.Label
 
     '''<summary>
-    '''RbtnConstingInsert control.
+    '''RbtnCostingInsert control.
     '''</summary>
     '''<remarks>
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents RbtnConstingInsert As Global.System.Web.UI.WebControls.RadioButtonList
+    Protected WithEvents RbtnCostingInsert As Global.System.Web.UI.WebControls.RadioButtonList
 
     '''<summary>
     '''UpdatePanel13 control.

@@ -151,7 +151,7 @@ Partial Class Expense_ExpenseDocument
             ExpenseID = getInfo.SelectMaxID(objCnn, tb, wf)
 
             Dim msg As String = ""
-            If getInfo.InsertExpense(objCnn, ExpenseID, TxtExpenseName.Text, TxtExpenseDesp.Text, CInt(RbtnConstingInsert.SelectedValue), CInt(TxtOrdering.Text), msg) = False Then
+            If getInfo.InsertExpense(objCnn, ExpenseID, TxtExpenseName.Text, TxtExpenseDesp.Text, CInt(RbtnCostingInsert.SelectedValue), CInt(TxtOrdering.Text), msg) = False Then
                 LblError.Text = msg
                 Exit Sub
             End If
@@ -173,7 +173,7 @@ Partial Class Expense_ExpenseDocument
 
     End Sub
 
-    Protected Sub ImgInsert_Click1(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles ImgInsert.Click
+    Protected Sub ImgInsert_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles ImgInsert.Click
         TxtExpenseDesp.Text = ""
         TxtExpenseName.Text = ""
         TxtOrdering.Text = ""
@@ -191,7 +191,7 @@ Partial Class Expense_ExpenseDocument
             ' Links are deleted only after the expense row is deleted, and the grid is refreshed
             ' only when both deletes succeed; a failed delete shows its error.
             If getInfo.DeleteExpense(objCnn, ID, msg) Then
-                If getInfo.DeleteEpenselinkAll(objCnn, ID, msg) Then
+                If getInfo.DeleteExpenselinkAll(objCnn, ID, msg) Then
                     Dim DT As DataTable = getInfo.expense(objCnn)
                     If DT.Rows.Count > 0 Then
                         GvExpense.DataSource = DT
@@ -267,13 +267,13 @@ Partial Class Expense_ExpenseDocument
                 Dim ExpenseID As Integer = Session("ExpenseID")
 
                 Dim msg As String = ""
-                If getInfo.UpdataExpense(objCnn, ExpenseID, TxtExpenseNameEdit.Text, TxtExpenseDespEdit.Text, CInt(RbtnCostingEdit.SelectedValue), CInt(TxtOrderingEdit.Text), msg) = False Then
+                If getInfo.UpdateExpense(objCnn, ExpenseID, TxtExpenseNameEdit.Text, TxtExpenseDespEdit.Text, CInt(RbtnCostingEdit.SelectedValue), CInt(TxtOrderingEdit.Text), msg) = False Then
                     LblError.Text = msg
                     Exit Sub
                 End If
                 ' Links are replaced as a whole: all are deleted, then one row is added per
                 ' checked group.
-                If getInfo.DeleteEpenselinkAll(objCnn, ExpenseID, msg) = False Then
+                If getInfo.DeleteExpenselinkAll(objCnn, ExpenseID, msg) = False Then
                     LblError.Text = msg
                     Exit Sub
                 End If

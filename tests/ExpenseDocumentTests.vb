@@ -50,9 +50,9 @@ Public Class ExpenseDocumentTests
         Assert.Empty(page.Checked("CkblDocInsert"))
         Assert.Equal("block", page.Popup("Pnl1"))
 
-        page.Click("BtnInsert", "TxtExpenseName", "ค่าที่พัก", "TxtExpenseDesp", "โรงแรม", "RbtnConstingInsert", "0", "TxtOrdering", "7", "CkblDocInsert$0", "1", "CkblDocInsert$2", "3")
+        page.Click("BtnInsert", "TxtExpenseName", "ค่าที่พัก", "TxtExpenseDesp", "โรงแรม", "RbtnCostingInsert", "0", "TxtOrdering", "7", "CkblDocInsert$0", "1", "CkblDocInsert$2", "3")
         page.Click("ImgInsert")
-        page.Click("BtnInsert", "TxtExpenseName", "ค่าน้ำมัน", "RbtnConstingInsert", "1", "TxtOrdering", "3", "CkblDocInsert$1", "2")
+        page.Click("BtnInsert", "TxtExpenseName", "ค่าน้ำมัน", "RbtnCostingInsert", "1", "TxtOrdering", "3", "CkblDocInsert$1", "2")
         Assert.Equal("1|ค่าที่พัก|โรงแรม|0|7;2|ค่าน้ำมัน||1|3", Sql("SELECT * FROM expense ORDER BY ExpenseID"))
         Assert.Equal("1|1;1|3;2|2", Sql("SELECT * FROM expenselink ORDER BY ExpenseID, DocumentTypeGroupID"))
         Assert.Equal({"ค่าน้ำมัน", "ค่าที่พัก"}, page.Names())
