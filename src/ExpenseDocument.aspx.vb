@@ -83,13 +83,13 @@ Partial Class Expense_ExpenseDocument
             Dim ImgUpdate As ImageButton = CType(e.Row.Cells(0).FindControl("ImgUpdate"), ImageButton)
 
             ImgSearch.CommandArgument = index.ToString
-            ImgSearch.TabIndex = index.ToString
+            ImgSearch.TabIndex = index
 
             ImgDelete.CommandArgument = index.ToString
-            ImgDelete.TabIndex = index.ToString
+            ImgDelete.TabIndex = index
 
             ImgUpdate.CommandArgument = index.ToString
-            ImgUpdate.TabIndex = index.ToString
+            ImgUpdate.TabIndex = index
 
             index = index + 1
 
@@ -108,8 +108,7 @@ Partial Class Expense_ExpenseDocument
         If Img.ImageUrl = "~/Images/menu_plus.gif" Then
             If gv.Rows.Count = 0 Then
 
-                Dim tb As New DataTable
-                tb = getInfo.expenseLink(objCnn, GvExpense.DataKeys.Item(sender.tabindex).Value.ToString)
+                Dim tb As DataTable = getInfo.expenseLink(objCnn, GvExpense.DataKeys.Item(sender.tabindex).Value)
                 If tb.Rows.Count > 0 Then
 
                     Session("DtExpenseLink") = tb
@@ -143,12 +142,10 @@ Partial Class Expense_ExpenseDocument
             ScriptManager.RegisterStartupScript(Page, GetType(String), "Test", "<script>alert('กรุณากรอกหมายเลขจัดเรียง ')</script>", False)
             Exit Sub
         Else
-            Dim tb As String = "expense"
-            Dim wf As String = "ExpenseID"
             Dim ExpenseID As Integer
             ' The new ID is read before the insert and then reused for every link row of this
             ' expense.
-            ExpenseID = getInfo.SelectMaxID(objCnn, tb, wf)
+            ExpenseID = getInfo.SelectMaxID(objCnn, "expense", "ExpenseID")
 
             Dim msg As String = ""
             If getInfo.InsertExpense(objCnn, ExpenseID, TxtExpenseName.Text, TxtExpenseDesp.Text, CInt(RbtnCostingInsert.SelectedValue), CInt(TxtOrdering.Text), msg) = False Then
@@ -158,7 +155,7 @@ Partial Class Expense_ExpenseDocument
 
             ' The expense row is already saved here, so a failed link insert leaves the expense
             ' and any earlier links in place.
-            For Me.i = 0 To CkblDocInsert.Items.Count - 1
+            For i = 0 To CkblDocInsert.Items.Count - 1
                 If CkblDocInsert.Items.Item(i).Selected Then
                     If getInfo.InsertExpenselink(objCnn, ExpenseID, CkblDocInsert.Items.Item(i).Value, msg) = False Then
                         LblError.Text = msg
@@ -177,14 +174,14 @@ Partial Class Expense_ExpenseDocument
         TxtExpenseDesp.Text = ""
         TxtExpenseName.Text = ""
         TxtOrdering.Text = ""
-        For Me.i = 0 To CkblDocInsert.Items.Count - 1
+        For i = 0 To CkblDocInsert.Items.Count - 1
             CkblDocInsert.Items(i).Selected = False
         Next
         ModalPopupExtender1.Show()
     End Sub
 
     Protected Sub ImgDelete_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim ID As Integer = GvExpense.DataKeys.Item(sender.tabindex).Value.ToString
+        Dim ID As Integer = GvExpense.DataKeys.Item(sender.tabindex).Value
         Dim msg As String = ""
         Try
 
@@ -214,7 +211,7 @@ Partial Class Expense_ExpenseDocument
     End Sub
 
     Protected Sub ImgUpdate_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim ExpenseID As Integer = GvExpense.DataKeys.Item(sender.tabindex).Value.ToString
+        Dim ExpenseID As Integer = GvExpense.DataKeys.Item(sender.tabindex).Value
         ' The dialog's Save button posts back in a separate request, and this session value is how
         ' BtnUpdate_Click knows which expense to update.
         Session("ExpenseID") = ExpenseID
@@ -233,14 +230,14 @@ Partial Class Expense_ExpenseDocument
 
 
         ' Checks left from an earlier edit are cleared before this expense's groups are ticked.
-        For Me.i = 0 To CkbDocEdit.Items.Count - 1
+        For i = 0 To CkbDocEdit.Items.Count - 1
             CkbDocEdit.Items(i).Selected = False
         Next
 
         Dim dt As DataTable
         dt = getInfo.SearchDocumentTypeGroupByExpenseID(objCnn, ExpenseID)
         If dt.Rows.Count > 0 Then
-            For Me.i = 0 To dt.Rows.Count - 1
+            For i = 0 To dt.Rows.Count - 1
                 ID = dt.Rows(i).Item("DocumentTypeGroupID")
                 For j As Integer = 0 To CkbDocEdit.Items.Count - 1
                     If ID = CkbDocEdit.Items(j).Value Then
@@ -277,7 +274,7 @@ Partial Class Expense_ExpenseDocument
                     LblError.Text = msg
                     Exit Sub
                 End If
-                For Me.i = 0 To CkbDocEdit.Items.Count - 1
+                For i = 0 To CkbDocEdit.Items.Count - 1
                     If CkbDocEdit.Items(i).Selected Then
                         If getInfo.InsertExpenselink(objCnn, ExpenseID, CkbDocEdit.Items(i).Value, msg) = False Then
                             LblError.Text = msg
@@ -288,7 +285,7 @@ Partial Class Expense_ExpenseDocument
                 Call GridViewExpense()
                 '----------------------------------หา index---
                 Dim num As Integer = 0
-                For Me.i = 0 To GvExpense.Rows.Count - 1
+                For i = 0 To GvExpense.Rows.Count - 1
                     If GvExpense.DataKeys(i).Value.ToString = ExpenseID Then
                         num = i
                         Exit For
@@ -298,8 +295,7 @@ Partial Class Expense_ExpenseDocument
                 Dim img As ImageButton = CType(GvExpense.Rows(num).FindControl("ImgSearch"), ImageButton)
                 Dim gv As GridView = CType(GvExpense.Rows(num).FindControl("GvExpenseLink"), GridView)
 
-                Dim tb As New DataTable
-                tb = getInfo.expenseLink(objCnn, ExpenseID)
+                Dim tb As DataTable = getInfo.expenseLink(objCnn, ExpenseID)
                 If tb.Rows.Count > 0 Then
                     Session("DtExpenseLink") = tb
                     gv.DataSource = tb
